@@ -62,7 +62,7 @@ Partial Class _enquiry
                 objmail.Body = mbody
 
                 objmail.Priority = MailPriority.Normal
-                SmtpMail.SmtpServer = "mail.enquiry-site.example"
+                SmtpMail.SmtpServer = ConfigurationManager.AppSettings("SmtpServer")
                 SmtpMail.Send(objmail)
                 ' Runs only after Send succeeds; a failed send keeps the visitor's input for a
                 ' retry.
