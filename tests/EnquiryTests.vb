@@ -11,7 +11,7 @@ End Class
 ' Starts serve.sh in a session of its own and ends its whole process group when the tests are done.
 Public Class SiteFixture
     Implements IDisposable
-    Public ReadOnly Site As Process
+    Private ReadOnly Site As Process
 
     Public Sub New()
         Site = Process.Start("setsid", "bash " & Path.GetFullPath("../../../../serve.sh"))
@@ -33,9 +33,6 @@ End Class
 Public Class EnquiryTests
     Implements IClassFixture(Of SiteFixture)
     Public Const Page As String = "http://127.0.0.1:8080/enquiry.aspx"
-
-    Public Sub New(ByVal site As SiteFixture)
-    End Sub
 
     ' Posts the form as a browser does: the hidden fields of a first GET, the given fields and cmdSubmit.
     Private Function Post(ByVal mName As String, ByVal mAccept As Boolean) As String
