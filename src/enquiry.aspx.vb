@@ -56,7 +56,7 @@ Partial Class _enquiry
                 "<b>Phone No:</b> " & Server.HtmlEncode(txtPhNo.Text) & "<br>" & _
                 "<b>Email ID:</b> " & Server.HtmlEncode(txtEmail.Text) & "<br>" & _
                 "<b>City:</b> " & Server.HtmlEncode(txtCity.Text) & "<br>" & _
-                "<b>Profession:</b> " & Server.HtmlEncode(Drop01.Text) & "<br>" & _
+                "<b>Profession:</b> " & Server.HtmlEncode(Drop01.SelectedItem.Text) & "<br>" & _
                 "<b>Comments:</b> " & Server.HtmlEncode(txtComment.Text) & "</body></html>"
 
                 objmail.Body = mbody

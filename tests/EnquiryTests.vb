@@ -104,6 +104,7 @@ Public Class EnquiryTests
             Assert.Contains("Subject: Feedback From Portal Website", mail)
             Assert.Contains("Content-Type: text/html", mail)
             Assert.Contains("<b>Name:</b> Asha &amp; Co<br>", mail)
+            Assert.Contains("<b>Profession:</b> Student<br>", mail)
             Assert.Single(Regex.Matches(mail, "^DATA", RegexOptions.Multiline))
             Assert.False(listener.Pending())
         Finally
